@@ -7,6 +7,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class labresult_approvedresultcancelation_aspx
         Inherits Global.LabResult_ApprovedResultCancelation
+        Implements Global.System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These are shared by every instance of the page and are set only once, behind the
