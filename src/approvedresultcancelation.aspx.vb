@@ -247,6 +247,7 @@ Partial Class LabResult_ApprovedResultCancelation
         RptApprovResultList.DataBind()
         txtBillNo.Value = ""
         txtPtNo.Value = ""
+        txtserviceno.Value = ""
         cmbClinic.SelectedIndex = 0
         cmbPatType.SelectedIndex = 0
         txtFrmDate.Value = System.DateTime.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
@@ -402,7 +403,7 @@ Partial Class LabResult_ApprovedResultCancelation
 
 
                 If Me.hdnCancelReasonParam.Value = "Y" Then
-                    ddlCancelreason.SelectedItem.Text = "--Select--"
+                    ddlCancelreason.SelectedIndex = 0
                 Else
                     txtCancelReason.Value = String.Empty
                 End If
@@ -493,7 +494,7 @@ Partial Class LabResult_ApprovedResultCancelation
                 End If
 
             Else
-                ViewState("Madatory") = Nothing
+                ViewState("Mandatory") = Nothing
 
                 If Me.hdnCancelReasonParam.Value = "Y" Then
                     _genFn.RunScript(Me, "$('#ddlCancelreason').removeClass('Mandatory');", True)
