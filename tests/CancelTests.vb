@@ -42,7 +42,7 @@ Public Class CancelTests
     <Fact>
     Public Sub AnEmptyMandatoryReasonSavesNothing()
         Using lab As New LabData()
-            lab.MakeReasonMandatory()
+            lab.SetReasonMandatory(True)
             Dim page = SearchBill(lab, 1)
             page.Tick(1)
 

@@ -42,12 +42,13 @@ Public Class LabData
         Execute("INSERT INTO user_menu_right VALUES (@id, @p0, 'LR', @p1)", userCode, right)
     End Sub
 
-    ''' <summary>Makes the cancel reason mandatory for every lab until the test ends.</summary>
-    Public Sub MakeReasonMandatory()
-        If Count("mandatory_field WHERE mdc_module = 'LR' AND mdc_screen = 'APPROVED RESULT CANCELLATION' AND mdc_field = 'TSC_REASON'") = 0 Then
-            Execute("INSERT INTO mandatory_field VALUES ('LR', 'APPROVED RESULT CANCELLATION', 'TSC_REASON')")
-            _undo.Add("DELETE FROM mandatory_field WHERE mdc_module = 'LR' AND mdc_screen = 'APPROVED RESULT CANCELLATION' AND mdc_field = 'TSC_REASON'")
-        End If
+    ''' <summary>Makes the cancel reason mandatory for every lab, or not, until the test ends.</summary>
+    Public Sub SetReasonMandatory(mandatory As Boolean)
+        Const Where As String = "mandatory_field WHERE mdc_module = 'LR' AND mdc_screen = 'APPROVED RESULT CANCELLATION' AND mdc_field = 'TSC_REASON'"
+        Const Insert As String = "INSERT INTO mandatory_field VALUES ('LR', 'APPROVED RESULT CANCELLATION', 'TSC_REASON')"
+        If (Count(Where) > 0) = mandatory Then Return
+        Execute(If(mandatory, Insert, "DELETE FROM " & Where))
+        _undo.Add(If(mandatory, "DELETE FROM " & Where, Insert))
     End Sub
 
     ''' <summary>Adds a bill of the patient (its keys get the prefix) at this test's hospital, unless another is given.</summary>

@@ -19,7 +19,7 @@ Public Class OpenPageTests
     Public Sub OpensWithHospitalsTodaysDatesServiceModeAndMandatoryReasonDropdown()
         Using lab As New LabData(showCancelReason:="Y", enableServiceNoSearch:="Y")
             lab.AddCancelReason("R1", "Wrong sample")
-            lab.MakeReasonMandatory()
+            lab.SetReasonMandatory(True)
             Dim page = PageSession.SignIn(lab.Id, "U1", lab.Id)
 
             Assert.DoesNotContain("Loading failed", page.Scripts)
@@ -39,6 +39,7 @@ Public Class OpenPageTests
     <Fact>
     Public Sub WithTheLabsFlagsOffOffersNoServiceModeAndAPlainReasonTextBox()
         Using lab As New LabData(showCancelReason:="N", enableServiceNoSearch:="N")
+            lab.SetReasonMandatory(False)
             Dim page = PageSession.SignIn(lab.Id, "U1", lab.Id)
 
             Assert.Equal({"Bill# Wise", "Patient ID Wise"}, page.OptionTexts("cmbWiseSelection"))
