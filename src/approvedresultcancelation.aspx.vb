@@ -21,7 +21,7 @@ Partial Class LabResult_ApprovedResultCancelation
                 txtBillNo.Focus()
                 txtFrmDate.Value = System.DateTime.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
                 txtToDate.Value = System.DateTime.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
-                Me.cmbWiseSelection.Value = "BW"
+                If IsNothing(Request("SearchSelection")) Then Me.cmbWiseSelection.Value = "BW"
                 LoadRights()
                 LoadClinic()
 
@@ -57,6 +57,7 @@ Partial Class LabResult_ApprovedResultCancelation
                 txtBillNo.Focus()
             Catch ex As Exception
                 Dim _genFn As New GenFunction
+                _genFn.AddToLogFile("Method : " & Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
                 _genFn.RunScript(Me, "ShowError('Warning','Loading failed.');", True)
 
             End Try
@@ -596,6 +597,7 @@ Partial Class LabResult_ApprovedResultCancelation
             Else
                 idxLi = cmbWiseSelection.Items.FindByValue("BW")
             End If
+            If IsNothing(idxLi) Then idxLi = cmbWiseSelection.Items.FindByValue("BW")
             idxLi.Selected = True
 
         Catch ex As Exception
