@@ -1,5 +1,3 @@
-Imports Npgsql
-
 Namespace Cylaza.Sysatro.CAS.Core
     Public Class MenuBLL
         ''' <summary>The menu rights granted to the user of the hospital in the module, one CMENU_UNIQUEID a row.</summary>

@@ -1,5 +1,3 @@
-Imports Npgsql
-
 Namespace Cylaza.Sysatro.CAS.Core
     Public Class SettingsBLL
         ''' <summary>The mandatory fields of the module's screens: MDC_SCREEN, MDC_FIELD.</summary>
