@@ -6,7 +6,6 @@ Imports System.Reflection
 Imports System.Globalization
 Imports System.Web
 Imports System.Data
-Imports System.Text
 Imports System.Web.UI.WebControls
 
 Partial Class LabResult_ApprovedResultCancelation
@@ -56,7 +55,6 @@ Partial Class LabResult_ApprovedResultCancelation
                 _genFn.RunScript(Me, "checkAll();SetDatatable();", True)
                 txtBillNo.Focus()
             Catch ex As Exception
-                Dim _genFn As New GenFunction
                 _genFn.AddToLogFile("Method : " & Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
                 _genFn.RunScript(Me, "ShowError('Warning','Loading failed.');", True)
 
@@ -97,8 +95,6 @@ Partial Class LabResult_ApprovedResultCancelation
     Private Sub LoadRights()
         Dim BllObj As New MenuBLL
         Dim Menudt As New DataTable
-        Dim strQuery As New StringBuilder
-        Dim strCategoryCodes As String = ""
 
         Menudt = BllObj.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "LR", "S", "")
 
@@ -141,7 +137,6 @@ Partial Class LabResult_ApprovedResultCancelation
 
         Try
             Clinic = ""
-            Dim _genFn As New GenFunction
             Dim BtMaster As New LabResultBLL
             Dim myObj As New DataTable
 
@@ -288,7 +283,6 @@ Partial Class LabResult_ApprovedResultCancelation
                 With dtoApprovedRes
                     If CType(RptApprovResultList.Items(i).FindControl("chkCancel"), HtmlInputCheckBox).Checked = True Then
 
-                        Dim xx As String = CType(RptApprovResultList.Items(i).FindControl("hidBillDate"), HtmlInputHidden).Value
                         If CType(RptApprovResultList.Items(i).FindControl("hidBillDate"), HtmlInputHidden).Value.Trim.Length > 0 Then
                             If Not _genFn.ConvertToDate(CType(RptApprovResultList.Items(i).FindControl("hidBillDate"), HtmlInputHidden).Value.Trim, BillDate, "dd/MM/yyyy hh:mm:ss tt") Then
                                 Throw New Exception("Erron on BillDate fromat")
@@ -436,9 +430,7 @@ Partial Class LabResult_ApprovedResultCancelation
         If IsDBNull(myValue) Then
             Return ""
         Else
-            Dim ss As String
-            ss = CType(myValue, Date).ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture)
-            Return ss
+            Return CType(myValue, Date).ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture)
         End If
     End Function
 
@@ -460,8 +452,6 @@ Partial Class LabResult_ApprovedResultCancelation
     End Function
 
     Private Sub LoadMandatoryFields()
-        Dim _genFn As New GenFunction
-
         Try
             Dim BtMaster As New SettingsBLL
             Dim dtMandFields As New DataTable
@@ -512,10 +502,6 @@ Partial Class LabResult_ApprovedResultCancelation
     End Sub
 
     Private Function ValidateControls() As Boolean
-        Dim _genFn As New GenFunction
-        Dim returnBit As Boolean = False
-
-
         If Me.hdnCancelReasonParam.Value = "Y" Then
 
             If ddlCancelreason.SelectedItem.Text = "--Select--" Then
@@ -527,8 +513,7 @@ Partial Class LabResult_ApprovedResultCancelation
                         _genFn.RunScript(Me, "ShowError('Warning','Please select cancel reason');", True)
                         LoadMandatoryFields()
                         ddlCancelreason.Focus()
-                        returnBit = False
-                        Return returnBit
+                        Return False
                     End If
                 End If
             End If
@@ -543,8 +528,7 @@ Partial Class LabResult_ApprovedResultCancelation
                         _genFn.RunScript(Me, "ShowError('Warning','Please enter cancel reason');", True)
                         LoadMandatoryFields()
                         txtCancelReason.Focus()
-                        returnBit = False
-                        Return returnBit
+                        Return False
                     End If
                 End If
             End If
@@ -552,8 +536,7 @@ Partial Class LabResult_ApprovedResultCancelation
         End If
 
 
-        returnBit = True
-        Return returnBit
+        Return True
     End Function
 
     Public Sub FillcmbWiseSelection()
@@ -601,7 +584,6 @@ Partial Class LabResult_ApprovedResultCancelation
             idxLi.Selected = True
 
         Catch ex As Exception
-            Dim _genFn As New GenFunction
             _genFn.AddToLogFile("Method : " & Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
