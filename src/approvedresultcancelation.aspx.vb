@@ -138,7 +138,7 @@ Partial Class LabResult_ApprovedResultCancelation
         Try
             Clinic = ""
             Dim BtMaster As New LabResultBLL
-            Dim myObj As New DataTable
+            Dim dtApprovedResults As New DataTable
 
 
             If Me.cmbWiseSelection.Value = "BW" Then
@@ -198,13 +198,13 @@ Partial Class LabResult_ApprovedResultCancelation
                 PatientType = cmbPatType.Value
             End If
 
-            myObj = BtMaster.GetApprovedResult(Bill_Date, To_Date, _
-                                               txtBillNo.Value.Trim, _
-                                               txtPtNo.Value.Trim, Clinic, _
-                                               PatientType, Session("LbCode"), txtserviceno.Value.Trim)
+            dtApprovedResults = BtMaster.GetApprovedResult(Bill_Date, To_Date, _
+                                                           txtBillNo.Value.Trim, _
+                                                           txtPtNo.Value.Trim, Clinic, _
+                                                           PatientType, Session("LbCode"), txtserviceno.Value.Trim)
 
-            If myObj.Rows.Count > 0 Then
-                RptApprovResultList.DataSource = myObj
+            If dtApprovedResults.Rows.Count > 0 Then
+                RptApprovResultList.DataSource = dtApprovedResults
                 RptApprovResultList.DataBind()
 
                 _genFn.RunScript(Me, "$('#btnUpdaetResult').removeAttr('disabled');", True)
@@ -212,7 +212,7 @@ Partial Class LabResult_ApprovedResultCancelation
                 _genFn.RunScript(Me, "SetDatatable();", True)
 
             Else
-                RptApprovResultList.DataSource = myObj
+                RptApprovResultList.DataSource = dtApprovedResults
                 RptApprovResultList.DataBind()
                 _genFn.RunScript(Me, "SetDatatable();", True)
                 txtPtNo.Value = ""
@@ -543,17 +543,17 @@ Partial Class LabResult_ApprovedResultCancelation
         Try
             Dim BtMaster As New LabResultBLL
             Dim PSetDto As LABParameterSettingDTO
-            Dim str As String = ""
+            Dim labCode As String = ""
 
 
             If IsNothing(Session("LbCode")) Then
                 'Get labcode from Outlet master
-                str = New LabResultBLL().GetLabOutLet(Session("HoCode").ToString.Trim()).Trim
+                labCode = BtMaster.GetLabOutLet(Session("HoCode").ToString.Trim()).Trim
             Else
-                str = Session("LbCode").ToString
+                labCode = Session("LbCode").ToString
             End If
 
-            PSetDto = BtMaster.GetLabParameter(Session("HoCode"), str)
+            PSetDto = BtMaster.GetLabParameter(Session("HoCode"), labCode)
             Dim li As New ListItem("Bill# Wise", "BW")
             li.Attributes.Add("data-accesskey", "1")
             li.Attributes.Add("title", "Bill# [Alt+1]")
@@ -569,19 +569,19 @@ Partial Class LabResult_ApprovedResultCancelation
                 li.Attributes.Add("title", "Service# [Alt+3]")
                 cmbWiseSelection.Items.Add(li)
             End If
-            Dim str1 As String = "BW,PW,SR"
-            Dim idxLi As ListItem
+            Dim searchModes As String = "BW,PW,SR"
+            Dim selectedItem As ListItem
             If Not IsNothing(Request("SearchSelection")) Then
-                If str1.Contains(Request("SearchSelection")) = True Then
-                    idxLi = cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim)
+                If searchModes.Contains(Request("SearchSelection")) = True Then
+                    selectedItem = cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim)
                 Else
-                    idxLi = cmbWiseSelection.Items.FindByValue("BW")
+                    selectedItem = cmbWiseSelection.Items.FindByValue("BW")
                 End If
             Else
-                idxLi = cmbWiseSelection.Items.FindByValue("BW")
+                selectedItem = cmbWiseSelection.Items.FindByValue("BW")
             End If
-            If IsNothing(idxLi) Then idxLi = cmbWiseSelection.Items.FindByValue("BW")
-            idxLi.Selected = True
+            If IsNothing(selectedItem) Then selectedItem = cmbWiseSelection.Items.FindByValue("BW")
+            selectedItem.Selected = True
 
         Catch ex As Exception
             _genFn.AddToLogFile("Method : " & Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
